@@ -1,0 +1,50 @@
+Partial Class mouseListForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btnLoadProcedure As Button
+    Friend WithEvents txtbLoadProcedure As TextBox
+    Friend WithEvents Label20 As Label
+    Friend WithEvents ContextMenuStripMouseList As ContextMenuStrip
+    Friend WithEvents EditToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents DeleteToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ContextMenuStripProcedures As ContextMenuStrip
+    Friend WithEvents EditProcedure As ToolStripMenuItem
+    Friend WithEvents DeleteProcedure As ToolStripMenuItem
+    Friend WithEvents btnEditProcedure As Button
+    Friend WithEvents btnEditMouseScore As Button
+    Friend WithEvents gridDBMouseScores As DataGridView
+    Friend WithEvents Label21 As Label
+    Friend WithEvents ContextMenuStripMouseScore As ContextMenuStrip
+    Friend WithEvents EditMouseScore As ToolStripMenuItem
+    Friend WithEvents DeleteMouseScore As ToolStripMenuItem
+    Friend WithEvents TxtBChosenLicense As TextBox
+    Friend WithEvents BtnChangeLicense As Button
+    Friend WithEvents LblHintInitWeight As Label
+    Friend WithEvents Label22 As Label
+    Friend WithEvents TxtBMaxMiceNumber As TextBox
+    Friend WithEvents RadioButtonSearchMiceSubproject As RadioButton
+    Friend WithEvents RadioButtonSearchAutoID As RadioButton
+    Friend WithEvents RadioButtonSearchPrivateNumber As RadioButton
+    Friend WithEvents Label23 As Label
+    Friend WithEvents TextBMiceNumberAssigned As TextBox
+    Friend WithEvents LblWarningMiceLeft As Label
+    Friend WithEvents CmbTermination As ComboBox
+    Friend WithEvents Label4 As Label
+    Friend WithEvents NewMouseScoreToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents NewProcedureToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents CheckBoxPassiveMouse As CheckBox
+    Friend WithEvents CheckBoxActiveMouse As CheckBox
+    Friend WithEvents RadioButtonSearchExperiment As RadioButton
+    Friend WithEvents TxtBNotesMS As TextBox
+    Friend WithEvents Label24 As Label
+    Friend WithEvents TxtBExperiment As TextBox
+    Friend WithEvents Label25 As Label
+    Friend WithEvents Label26 As Label
+    Friend WithEvents Label27 As Label
+    Friend WithEvents Label28 As Label
+    Friend WithEvents BtnTerminateMouse As Button
+    Friend WithEvents TerminateMouseToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents CmbGMO As ComboBox
+    Friend WithEvents Label29 As Label
+    Friend WithEvents ListBoxAvailableProcedures As ListBox
+End Class
