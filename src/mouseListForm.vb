@@ -106,6 +106,7 @@ Partial Public Class mouseListForm
     ''' characters whatever character set Auto picks for the entry point.
     ''' </summary>
     Private Declare Auto Function SendMessage Lib "user32.dll" (ByVal hWnd As IntPtr, ByVal msg As Integer, ByVal wParam As Integer, <Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.LPWStr)> ByVal lParam As String) As Integer
+    Private Const EM_SETCUEBANNER As Integer = &H1501
 
     ''' <summary>
     ''' Field initializers such as decimalSeparator run before this body, so that separator is read

@@ -1,0 +1,39 @@
+Public Class ChoosingLicenseTests
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        CloseAll()
+    End Sub
+
+    <Fact>
+    Public Sub J1_LoadDatabaseChooseUserAndLicenseOpensMainForm()
+        NewDb()
+        Dim cl = mouselistv1.My.MyProject.Forms.ChoosingLicense
+        cl.Show()
+        Answer(Sub() cl.BtnLoadDB.PerformClick(), Db)
+        Assert.Equal("Data Source=" & Db, cl.LblDBPath.Text)
+        Assert.Equal({"Anna", "Ben"}, cl.cmbChooseUser.Items.Cast(Of DataRowView).Select(Function(r) r("name").ToString()))
+        Assert.Equal({"L-1", "L-2"}, cl.cmbChooseLicense.Items.Cast(Of DataRowView).Select(Function(r) r("licenseNumber").ToString()))
+        cl.cmbChooseLicense.SelectedIndex = 1
+        cl.cmbChooseUser.SelectedIndex = 1
+        cl.BtnLoadLicense.PerformClick()
+
+        Dim main = mouselistv1.My.MyProject.Forms.mouseListForm
+        Assert.True(main.Visible)
+        Assert.True(cl.IsDisposed)
+        Assert.Equal("L-2", main.TxtBChosenLicense.Text)
+        Assert.EndsWith("user: Ben", main.Text)
+        Assert.Equal({"SP-C"}, main.cmbSubprojects.Items.Cast(Of DataRowView).Select(Function(r) r("subproject").ToString()))
+    End Sub
+
+    <Fact>
+    Public Sub J1_CancelledFileDialogLeavesListsEmptyAndLoadLicenseDisabled()
+        NewDb()
+        Dim cl = mouselistv1.My.MyProject.Forms.ChoosingLicense
+        cl.Show()
+        Answer(Sub() cl.BtnLoadDB.PerformClick(), "Cancel")
+        Assert.Equal(0, cl.cmbChooseUser.Items.Count)
+        Assert.Equal(0, cl.cmbChooseLicense.Items.Count)
+        Assert.False(cl.BtnLoadLicense.Enabled)
+    End Sub
+End Class
