@@ -6,7 +6,7 @@
 ''' </summary>
 Module Ui
     ' Two users, two licences (the second without cumulative criteria), their subprojects,
-    ' genotypes, procedures and termination reasons, and three mice of licence 1 (103 terminated).
+    ' genotypes, procedures and termination reasons, and four mice of licence 1 (103 terminated).
     Public Const BaseRows As String = "
 INSERT INTO user VALUES (1,'Anna'),(2,'Ben');
 INSERT INTO cumulative VALUES (1,2,15,1,1);
@@ -19,7 +19,7 @@ INSERT INTO postsurgeryAnalgesia VALUES (1,'Carprofen'),(2,'Buprenorphine');
 INSERT INTO procedureType VALUES (1,'Craniotomy',1,1),(2,'Injection',2,2);
 INSERT INTO proceduresInSubprojects VALUES (1,1),(2,1),(2,2),(1,3);
 INSERT INTO termination VALUES (1,'End of experiment'),(2,'Criteria reached');
-INSERT INTO mouse VALUES (101,'M1','E1','2026-01-05',NULL,'WT',1,1,1,NULL),(102,'M2','E2','2026-02-10',NULL,'KO',2,1,1,NULL),(103,'M3','E1','2026-01-07','2026-06-01','WT',1,1,1,1);
+INSERT INTO mouse VALUES (101,'M1','E1','2026-01-05',NULL,'WT',1,1,1,NULL),(102,'M2','E2','2026-02-10',NULL,'KO',2,1,1,NULL),(103,'M3','E1','2026-01-07','2026-06-01','WT',1,1,1,1),(104,'M4','E3','2026-03-01',NULL,'TG',3,2,2,NULL);
 "
     Public Db As String
 
@@ -115,6 +115,15 @@ INSERT INTO mouse VALUES (101,'M1','E1','2026-01-05',NULL,'WT',1,1,1,NULL),(102,
     Sub CloseAll()
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             f.Close()
+        Next
+    End Sub
+
+    ' A mouse click on a grid row as the user makes it: the grid's own hit test and selection run.
+    Sub ClickRow(grid As DataGridView, row As Integer, button As MouseButtons)
+        Dim r = grid.GetCellDisplayRectangle(0, row, False)
+        Dim args As New MouseEventArgs(button, 1, r.X + 3, r.Y + 3, 0)
+        For Each name In {"OnMouseDown", "OnMouseUp"}
+            GetType(DataGridView).GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(grid, {args})
         Next
     End Sub
 
