@@ -436,9 +436,9 @@ Partial Public Class mouseListForm
             dtGenotype = loadGenotype(mouseSubprojectRam)
             cmbGenotype.DataSource = dtGenotype
             cmbGenotype.DisplayMember = "genotype"
-            ' Column 3 of the first genotype row decides whether the GMO choice is restored from
+            ' genMod of the mouse's own genotype decides whether the GMO choice is restored from
             ' the cache. When it is 0, the cached text is selected.
-            chosenGenModRam = Int32.Parse(dtGenotype.Rows(0).ItemArray(3).ToString())
+            chosenGenModRam = Int32.Parse(assignGenotype(genotypeRam).Rows(0).ItemArray(2).ToString())
             ' FindStringExact returns -1 when the cached genotype is absent, which leaves no item
             ' selected.
             cmbGenotype.SelectedIndex = cmbGenotype.FindStringExact(genotypeRam)

@@ -94,8 +94,8 @@ Partial Public Class mouseListForm
 
             subprojectTable = loadGenotype(mouseSubprojectRam)
             cmbGenotype.DisplayMember = "genotype"
-            cmbGenotype.SelectedIndex = cmbGenotype.FindStringExact(genotypeRam)
             cmbGenotype.DataSource = subprojectTable
+            cmbGenotype.SelectedIndex = cmbGenotype.FindStringExact(genotypeRam)
             ' The Simple style with Enabled off shows the genotype as fixed text.
             ' BtnTerminateMouse_Click restores DropDownList afterwards.
             cmbGenotype.DropDownStyle = ComboBoxStyle.Simple

@@ -12,8 +12,8 @@ INSERT INTO user VALUES (1,'Anna'),(2,'Ben');
 INSERT INTO cumulative VALUES (1,2,15,1,1);
 INSERT INTO license VALUES (1,'L-1',3.5,20,3,3,2,2,2,15,2,1,2,1,1),(2,'L-2',3.5,20,3,3,0,0,0,0,0,0,0,0,1);
 INSERT INTO subproject VALUES (1,'SP-A',20,1),(2,'SP-B',10,1),(3,'SP-C',5,2);
-INSERT INTO genotype VALUES (1,'C57BL/6',1),(2,'APP/PS1',0),(3,'Thy1-GFP',3);
-INSERT INTO genotypeForSubproject VALUES (1,1),(1,2),(2,3),(3,1),(3,2);
+INSERT INTO genotype VALUES (1,'C57BL/6',1),(2,'APP/PS1',0),(3,'Thy1-GFP',3),(4,'Tau',0);
+INSERT INTO genotypeForSubproject VALUES (1,1),(1,2),(1,4),(2,3),(3,1),(3,2);
 INSERT INTO anasthesiaType VALUES (1,'MMF'),(2,'Isoflurane');
 INSERT INTO postsurgeryAnalgesia VALUES (1,'Carprofen'),(2,'Buprenorphine');
 INSERT INTO procedureType VALUES (1,'Craniotomy',1,1),(2,'Injection',2,2);
@@ -64,7 +64,7 @@ INSERT INTO mouse VALUES (101,'M1','E1','2026-01-05',NULL,'WT',1,1,1,NULL),(102,
                 For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
                     If Not f.Modal OrElse handled.Contains(f) Then Continue For
                     handled.Add(f)
-                    seen.Add(f.Text & ": " & String.Join(" ", Texts(f)))
+                    seen.Add(f.Text & ": " & Message(f))
                     Dim a = If(queue.Count > 0, queue.Dequeue(), If(Find(Of Button)(f, "OK") IsNot Nothing, "OK", "No"))
                     If a.StartsWith("/") Then
                         All(f).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = a
@@ -92,8 +92,10 @@ INSERT INTO mouse VALUES (101,'M1','E1','2026-01-05',NULL,'WT',1,1,1,NULL),(102,
         Next
     End Function
 
-    Private Function Texts(f As Form) As IEnumerable(Of String)
-        Return All(f).Where(Function(c) TypeOf c Is Label).Select(Function(c) c.Text)
+    ' Mono's message box draws its message, which it keeps in the field msgbox_text.
+    Private Function Message(f As Form) As String
+        Dim field = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        Return If(field Is Nothing, "", CStr(field.GetValue(f)))
     End Function
 
     Private Function Find(Of T As Control)(f As Form, text As String) As T
@@ -125,6 +127,11 @@ INSERT INTO mouse VALUES (101,'M1','E1','2026-01-05',NULL,'WT',1,1,1,NULL),(102,
         For Each name In {"OnMouseDown", "OnMouseUp"}
             GetType(DataGridView).GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(grid, {args})
         Next
+    End Sub
+
+    ' Leaving a field, as the user does with Tab or a click elsewhere.
+    Sub Leave(field As Control)
+        GetType(Control).GetMethod("OnLostFocus", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(field, {EventArgs.Empty})
     End Sub
 
     Function Column(grid As DataGridView, name As String) As String()
