@@ -355,12 +355,12 @@ Partial Public Class mouseListForm
                                 End If
                             Next
                         End If
-                    Else
-                        MessageBox.Show("Invalid Input! Numbers (also decimals) only.", "Error Message", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                        txtbWeight.Clear()
-                        Exit Sub
                     End If
                 End If
+            Else
+                MessageBox.Show("Invalid Input! Numbers (also decimals) only.", "Error Message", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                txtbWeight.Clear()
+                Exit Sub
             End If
         End If
 
