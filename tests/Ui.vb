@@ -120,13 +120,17 @@ INSERT INTO mouse VALUES (101,'M1','E1','2026-01-05',NULL,'WT',1,1,1,NULL),(102,
         Next
     End Sub
 
-    ' A mouse click on a grid row as the user makes it: the grid's own hit test and selection run.
-    Sub ClickRow(grid As DataGridView, row As Integer, button As MouseButtons)
-        Dim r = grid.GetCellDisplayRectangle(0, row, False)
-        Dim args As New MouseEventArgs(button, 1, r.X + 3, r.Y + 3, 0)
+    ' A mouse click as the user makes it, just inside a point of the control: its own hit test
+    ' and selection run.
+    Sub Click(target As Control, at As Point, button As MouseButtons)
+        Dim args As New MouseEventArgs(button, 1, at.X + 3, at.Y + 3, 0)
         For Each name In {"OnMouseDown", "OnMouseUp"}
-            GetType(DataGridView).GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(grid, {args})
+            GetType(Control).GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(target, {args})
         Next
+    End Sub
+
+    Sub ClickRow(grid As DataGridView, row As Integer, button As MouseButtons)
+        Click(grid, grid.GetCellDisplayRectangle(0, row, False).Location, button)
     End Sub
 
     ' Leaving a field, as the user does with Tab or a click elsewhere.
