@@ -1,9 +1,5 @@
 Public Class ChoosingLicenseTests
-    Implements IDisposable
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        CloseAll()
-    End Sub
+    Inherits FormTest
 
     <Fact>
     Public Sub J1_LoadDatabaseChooseUserAndLicenseOpensMainForm()

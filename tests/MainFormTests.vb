@@ -1,9 +1,5 @@
 Public Class MainFormTests
-    Implements IDisposable
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        CloseAll()
-    End Sub
+    Inherits FormTest
 
     Private Shared Function Names(combo As ListControl, column As String) As String()
         Dim items = If(TypeOf combo Is ComboBox, DirectCast(combo, ComboBox).Items.Cast(Of DataRowView), DirectCast(combo, ListBox).Items.Cast(Of DataRowView))

@@ -1,9 +1,5 @@
 Public Class MouseTests
-    Implements IDisposable
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        CloseAll()
-    End Sub
+    Inherits FormTest
 
     Private Const MouseRow As String = "SELECT mouseNumber, experiment, dateOfBirth, genModified, genotype_id, subproject_id, user_id, dateOfDeath, termination_id FROM mouse WHERE mouseAutoID = "
 

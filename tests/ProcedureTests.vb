@@ -1,9 +1,5 @@
 Public Class ProcedureTests
-    Implements IDisposable
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        CloseAll()
-    End Sub
+    Inherits FormTest
 
     Private Const Procedures As String = BaseRows & "INSERT INTO procedure VALUES (1,102,1,'2026-03-02','first','AFN'),(2,102,2,'2026-03-05','second','-none-'),(3,101,1,'2026-03-03','other','AFN');"
     Private Const ProcedureRow As String = "SELECT mouseAutoID_id, procedureType_id, dateOfProcedure, notes, antagonist FROM procedure WHERE id = "

@@ -1,9 +1,5 @@
 Public Class ScoreTests
-    Implements IDisposable
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        CloseAll()
-    End Sub
+    Inherits FormTest
 
     ' Mouse 102 weighs 30 g at first, then two days over every cumulative limit of licence L-1.
     Private Const Scores As String = BaseRows & "INSERT INTO mouseScore VALUES (1,102,'2026-03-01',30,0,0,0,''),(2,102,'2026-03-02',25,2.5,2,2,''),(3,102,'2026-03-03',25,2.5,2,2,'');

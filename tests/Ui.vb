@@ -113,12 +113,6 @@ INSERT INTO mouse VALUES (101,'M1','E1','2026-01-05',NULL,'WT',1,1,1,NULL),(102,
         Return mouselistv1.My.MyProject.Forms.mouseListForm
     End Function
 
-    ' Closes every form the test left open.
-    Sub CloseAll()
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            f.Close()
-        Next
-    End Sub
 
     ' A mouse click as the user makes it, just inside a point of the control: its own hit test
     ' and selection run.
@@ -142,3 +136,14 @@ INSERT INTO mouse VALUES (101,'M1','E1','2026-01-05',NULL,'WT',1,1,1,NULL),(102,
         Return grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(name).Value.ToString()).ToArray()
     End Function
 End Module
+
+' Each test closes every form it left open.
+Public MustInherit Class FormTest
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            f.Close()
+        Next
+    End Sub
+End Class
