@@ -23,8 +23,8 @@ INSERT INTO mouse VALUES (101,'M1','E1','2026-01-05',NULL,'WT',1,1,1,NULL),(102,
 "
     Public Db As String
 
-    ' Makes the test's database and returns its path.
-    Function NewDb(Optional rows As String = BaseRows) As String
+    ' Makes the test's database, whose path is Db.
+    Sub NewDb(Optional rows As String = BaseRows)
         Db = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".db")
         Dim schema = IO.File.ReadAllText(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "DBMouselist.sql"))
         Using cn As New SQLiteConnection("Data Source=" & Db)
@@ -33,8 +33,7 @@ INSERT INTO mouse VALUES (101,'M1','E1','2026-01-05',NULL,'WT',1,1,1,NULL),(102,
                 cmd.ExecuteNonQuery()
             End Using
         End Using
-        Return Db
-    End Function
+    End Sub
 
     Function Query(sql As String) As DataTable
         Dim t As New DataTable
@@ -47,13 +46,12 @@ INSERT INTO mouse VALUES (101,'M1','E1','2026-01-05',NULL,'WT',1,1,1,NULL),(102,
     End Function
 
     Function Scalar(sql As String) As String
-        Dim t = Query(sql)
-        Return If(t.Rows.Count = 0, Nothing, t.Rows(0)(0).ToString())
+        Return Query(sql).Rows(0)(0).ToString()
     End Function
 
     ' Runs the action; each modal dialog it opens is answered in turn by a button text, or by a
     ' file path for the file dialog. A dialog beyond the answers gets "OK", else "No". Returns the
-    ' caption and texts of every dialog seen.
+    ' caption and message of every dialog seen.
     Function Answer(action As Action, ParamArray answers() As String) As List(Of String)
         Dim seen As New List(Of String)
         Dim queue As New Queue(Of String)(answers)
@@ -99,7 +97,7 @@ INSERT INTO mouse VALUES (101,'M1','E1','2026-01-05',NULL,'WT',1,1,1,NULL),(102,
     End Function
 
     Private Function Find(Of T As Control)(f As Form, text As String) As T
-        Return All(f).OfType(Of T).FirstOrDefault(Function(c) text Is Nothing OrElse c.Text.Replace("&", "") = text)
+        Return All(f).OfType(Of T).FirstOrDefault(Function(c) c.Text.Replace("&", "") = text)
     End Function
 
     ' J1 as a user does it: load the database, choose licence and user, "4. Load license".
@@ -112,7 +110,6 @@ INSERT INTO mouse VALUES (101,'M1','E1','2026-01-05',NULL,'WT',1,1,1,NULL),(102,
         cl.BtnLoadLicense.PerformClick()
         Return mouselistv1.My.MyProject.Forms.mouseListForm
     End Function
-
 
     ' A mouse click as the user makes it, just inside a point of the control: its own hit test
     ' and selection run.
