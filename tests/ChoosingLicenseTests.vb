@@ -8,8 +8,8 @@ Public Class ChoosingLicenseTests
         cl.Show()
         Answer(Sub() cl.BtnLoadDB.PerformClick(), Db)
         Assert.Equal("Data Source=" & Db, cl.LblDBPath.Text)
-        Assert.Equal({"Anna", "Ben"}, cl.cmbChooseUser.Items.Cast(Of DataRowView).Select(Function(r) r("name").ToString()))
-        Assert.Equal({"L-1", "L-2"}, cl.cmbChooseLicense.Items.Cast(Of DataRowView).Select(Function(r) r("licenseNumber").ToString()))
+        Assert.Equal({"Anna", "Ben"}, Names(cl.cmbChooseUser.Items, "name"))
+        Assert.Equal({"L-1", "L-2"}, Names(cl.cmbChooseLicense.Items, "licenseNumber"))
         cl.cmbChooseLicense.SelectedIndex = 1
         cl.cmbChooseUser.SelectedIndex = 1
         cl.BtnLoadLicense.PerformClick()
@@ -19,7 +19,7 @@ Public Class ChoosingLicenseTests
         Assert.True(cl.IsDisposed)
         Assert.Equal("L-2", main.TxtBChosenLicense.Text)
         Assert.EndsWith("user: Ben", main.Text)
-        Assert.Equal({"SP-C"}, main.cmbSubprojects.Items.Cast(Of DataRowView).Select(Function(r) r("subproject").ToString()))
+        Assert.Equal({"SP-C"}, Names(main.cmbSubprojects.Items, "subproject"))
     End Sub
 
     <Fact>

@@ -1,18 +1,13 @@
 Public Class MainFormTests
     Inherits FormTest
 
-    Private Shared Function Names(combo As ListControl, column As String) As String()
-        Dim items = If(TypeOf combo Is ComboBox, DirectCast(combo, ComboBox).Items.Cast(Of DataRowView), DirectCast(combo, ListBox).Items.Cast(Of DataRowView))
-        Return items.Select(Function(r) r(column).ToString()).ToArray()
-    End Function
-
     <Fact>
     Public Sub J2_LicenceOverview()
         NewDb()
         Dim main = OpenMain()
         Assert.Equal("L-1", main.TxtBChosenLicense.Text)
         Assert.EndsWith("user: Anna", main.Text)
-        Assert.Equal({"SP-A", "SP-B"}, Names(main.cmbSubprojects, "subproject"))
+        Assert.Equal({"SP-A", "SP-B"}, Names(main.cmbSubprojects.Items, "subproject"))
         Assert.Equal("20", main.TxtBMaxMiceNumber.Text)
         Assert.Equal("3", main.TextBMiceNumberAssigned.Text)
         Assert.Equal("", main.LblWarningMiceLeft.Text)
@@ -41,8 +36,8 @@ INSERT INTO mouse (mouseAutoID, genotype_id, subproject_id) SELECT sp*100+i, 1, 
         Dim main = OpenMain()
         main.RadioButtonSearchMiceSubproject.Checked = True
         main.cmbSubprojects.SelectedIndex = 1
-        Assert.Equal({"Injection"}, Names(main.ListBoxAvailableProcedures, "procedure"))
-        Assert.Equal({"Thy1-GFP"}, Names(main.cmbGenotype, "genotype"))
+        Assert.Equal({"Injection"}, Names(main.ListBoxAvailableProcedures.Items, "procedure"))
+        Assert.Equal({"Thy1-GFP"}, Names(main.cmbGenotype.Items, "genotype"))
         Assert.Equal("10", main.TxtBMaxMiceNumber.Text)
         Assert.Equal("1", main.TextBMiceNumberAssigned.Text)
         Assert.Equal({"104"}, Column(main.gridDBMouseList, "mouseAutoID"))
@@ -112,7 +107,7 @@ INSERT INTO procedure VALUES (1,102,1,'2026-03-02','first','AFN');")
         Dim second = OpenMain(1)
         Assert.NotSame(first, second)
         Assert.Equal("L-2", second.TxtBChosenLicense.Text)
-        Assert.Equal({"SP-C"}, Names(second.cmbSubprojects, "subproject"))
+        Assert.Equal({"SP-C"}, Names(second.cmbSubprojects.Items, "subproject"))
         Assert.Equal("5", second.TxtBMaxMiceNumber.Text)
     End Sub
 End Class

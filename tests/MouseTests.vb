@@ -16,7 +16,7 @@ Public Class MouseTests
         main.CmbGMO.SelectedIndex = main.CmbGMO.FindStringExact("KI")
         Dim seen = Answer(Sub() main.btnNewMouse.PerformClick(), "Yes")
         Assert.Single(seen)
-        Assert.Equal({"M9", "E9", "2026-04-01", "KI", "2", "1", "2", "", ""}, Query(MouseRow & "200").Rows(0).ItemArray.Select(Function(v) v.ToString()))
+        Assert.Equal({"M9", "E9", "2026-04-01", "KI", "2", "1", "2", "", ""}, Row(MouseRow & "200"))
         Assert.Contains("200", Column(main.gridDBMouseList, "mouseAutoID"))
         Assert.Equal("", main.txtbMouseAutoID.Text)
     End Sub
@@ -69,7 +69,7 @@ INSERT INTO genotypeForSubproject VALUES (16,1); INSERT INTO mouse (mouseAutoID,
         main.TxtBExperiment.Text = "E2b"
         main.cmbGenotype.SelectedIndex = main.cmbGenotype.FindStringExact("Tau")
         Answer(Sub() main.btnEditMouse.PerformClick(), "Yes")
-        Assert.Equal({"M2b", "E2b", "2026-02-10", "KO", "4", "1"}, Query(MouseRow & "102").Rows(0).ItemArray.Take(6).Select(Function(v) v.ToString()))
+        Assert.Equal({"M2b", "E2b", "2026-02-10", "KO", "4", "1"}, Row(MouseRow & "102").Take(6))
     End Sub
 
     <Fact>
@@ -83,7 +83,7 @@ INSERT INTO genotypeForSubproject VALUES (16,1); INSERT INTO mouse (mouseAutoID,
         main.CmbTermination.SelectedIndex = 1
         main.DateOfDeath.Value = New Date(2026, 7, 1)
         Answer(Sub() main.BtnTerminateMouse.PerformClick(), "Yes")
-        Assert.Equal({"2026-07-01", "2"}, Query(MouseRow & "102").Rows(0).ItemArray.Skip(7).Select(Function(v) v.ToString()))
+        Assert.Equal({"2026-07-01", "2"}, Row(MouseRow & "102").Skip(7))
         Assert.Equal({"101", "104"}, Column(main.gridDBMouseList, "mouseAutoID"))
         main.CheckBoxPassiveMouse.Checked = True
         main.btnSearchMouse.PerformClick()

@@ -24,7 +24,7 @@ Public Class ProcedureTests
         main.DateOfProcedure.Value = New Date(2026, 5, 1)
         main.txtbNotesP.Text = "ip"
         Answer(Sub() main.btnNewProcedure.PerformClick(), "Yes")
-        Assert.Equal({"104", "2", "2026-05-01", "ip", "-none-"}, Query(ProcedureRow & "1").Rows(0).ItemArray.Select(Function(v) v.ToString()))
+        Assert.Equal({"104", "2", "2026-05-01", "ip", "-none-"}, Row(ProcedureRow & "1"))
         Assert.True(main.cmbSubprojects.Enabled)
         Assert.Equal("", main.txtbMouseForProcedure.Text)
     End Sub
@@ -65,8 +65,8 @@ Public Class ProcedureTests
         main.DateOfProcedure.Value = New Date(2026, 3, 6)
         main.txtbNotesP.Text = "changed"
         Answer(Sub() main.btnEditProcedure.PerformClick(), "Yes")
-        Assert.Equal({"102", "1", "2026-03-06", "changed", "AFN"}, Query(ProcedureRow & "2").Rows(0).ItemArray.Select(Function(v) v.ToString()))
-        Assert.Equal({"102", "1", "2026-03-02", "first", "AFN"}, Query(ProcedureRow & "1").Rows(0).ItemArray.Select(Function(v) v.ToString()))
+        Assert.Equal({"102", "1", "2026-03-06", "changed", "AFN"}, Row(ProcedureRow & "2"))
+        Assert.Equal({"102", "1", "2026-03-02", "first", "AFN"}, Row(ProcedureRow & "1"))
         Assert.True(main.cmbSubprojects.Enabled)
     End Sub
 

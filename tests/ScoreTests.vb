@@ -33,7 +33,7 @@ INSERT INTO mouse VALUES (110,'M10','E5','2026-01-05',NULL,'WT',1,3,1,NULL); INS
         main.TxtBNotesMS.Text = "calm"
         Dim seen = Answer(Sub() main.btnNewMouseScore.PerformClick(), "Yes")
         Assert.Equal("Please confirm", seen.Single().Split(":"c)(0))
-        Assert.Equal({"102", "2026-03-04", "29", "0.5", "1", "0", "calm"}, Query(ScoreRow & "5").Rows(0).ItemArray.Select(Function(v) v.ToString()))
+        Assert.Equal({"102", "2026-03-04", "29", "0.5", "1", "0", "calm"}, Row(ScoreRow & "5"))
         Assert.Equal("", main.txtbNewMouseScoreMouse.Text & main.txtbWeight.Text & main.txtbMotoricScore.Text & main.TxtBNotesMS.Text & main.LblHintInitWeight.Text)
     End Sub
 
@@ -110,8 +110,8 @@ INSERT INTO mouse VALUES (110,'M10','E5','2026-01-05',NULL,'WT',1,3,1,NULL); INS
         main.txtbBehavior.Text = "1"
         main.TxtBNotesMS.Text = "better"
         Answer(Sub() main.btnEditMouseScore.PerformClick(), "Yes")
-        Assert.Equal({"102", "2026-03-02", "26.5", "2.5", "2", "1", "better"}, Query(ScoreRow & "2").Rows(0).ItemArray.Select(Function(v) v.ToString()))
-        Assert.Equal({"102", "2026-03-03", "25", "2.5", "2", "2", ""}, Query(ScoreRow & "3").Rows(0).ItemArray.Select(Function(v) v.ToString()))
+        Assert.Equal({"102", "2026-03-02", "26.5", "2.5", "2", "1", "better"}, Row(ScoreRow & "2"))
+        Assert.Equal({"102", "2026-03-03", "25", "2.5", "2", "2", ""}, Row(ScoreRow & "3"))
     End Sub
 
     <Fact>

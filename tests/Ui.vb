@@ -45,6 +45,16 @@ INSERT INTO mouse VALUES (101,'M1','E1','2026-01-05',NULL,'WT',1,1,1,NULL),(102,
         Return t
     End Function
 
+    ' The first row of a query, each value as text.
+    Function Row(sql As String) As String()
+        Return Query(sql).Rows(0).ItemArray.Select(Function(v) v.ToString()).ToArray()
+    End Function
+
+    ' A column of the rows bound to a combo or list box.
+    Function Names(items As IEnumerable, column As String) As String()
+        Return items.Cast(Of DataRowView).Select(Function(r) r(column).ToString()).ToArray()
+    End Function
+
     Function Scalar(sql As String) As String
         Return Query(sql).Rows(0)(0).ToString()
     End Function
