@@ -69,6 +69,12 @@ Public Class ChoosingLicense
             LblDBPath.Text = DB_Path
             Dim dbDataTable1 As New DataTable
             dbDataTable1 = loadLicense()
+            ' A file that cannot be read, or has no license table, gives a table without columns:
+            ' its message is shown, and nothing is bound or loaded from it.
+            If dbDataTable1.Columns.Count = 0 Then
+                BtnLoadLicense.Enabled = False
+                Exit Sub
+            End If
             ' ValueMember and DisplayMember are set before DataSource because assigning DataSource
             ' raises SelectedIndexChanged, and that handler needs SelectedValue to be the "id"
             ' value.

@@ -197,6 +197,9 @@ Partial Public Class mouseListForm
         ElseIf CmbGMO.Text = Nothing Then
             MessageBox.Show("Please specify a GMO.")
             Exit Sub
+        ElseIf assignGenotype(cmbGenotype.Text).Rows.Count < 1 Then
+            MessageBox.Show("Please specify a genotype.")
+            Exit Sub
         ElseIf MessageBox.Show("Are following input data correct?" & System.Environment.NewLine _
                                & " " & System.Environment.NewLine _
                                & "Mouse Auto ID:   " & txtbMouseAutoID.Text & System.Environment.NewLine _
@@ -345,7 +348,7 @@ Partial Public Class mouseListForm
                         If gridDBMouseScores.Columns.Count > 2 Then
                             Dim GridCount As Integer = gridDBMouseScores.Rows.Count() - 1
                             Dim RowNeg As Integer = GridCount - CheckCumWeight().Item1 + 1
-                            For RowPos As Integer = GridCount To RowNeg Step -1
+                            For RowPos As Integer = GridCount To Math.Max(RowNeg, 0) Step -1
                                 If Double.Parse(gridDBMouseScores.Rows(RowPos).Cells("weight").Value.ToString()) >= (1 - CheckCumWeight().Item2) * InitialWeight Then
                                     Exit For
                                 ElseIf RowPos = RowNeg Then

@@ -28,8 +28,9 @@ Partial Public Class mouseListForm
                         ' Looks back over the newest Item1 grid rows, from the last row upwards.
                         ' With Item1 = 3, Item2 = 2 and 10 rows, it checks rows 9, 8 and 7. Any
                         ' row at or below Item2 ends the check. Only when all of them are above it
-                        ' does the typed score decide the warning.
-                        For i = MotorIndex To MotorIndex - CheckCumMotoricScore.Item1 + 1 Step -1
+                        ' does the typed score decide the warning. With fewer rows than Item1 the
+                        ' loop stops at row 0 and no warning is shown.
+                        For i = MotorIndex To Math.Max(MotorIndex - CheckCumMotoricScore.Item1 + 1, 0) Step -1
                             If Double.Parse(gridDBMouseScores.Rows(i).Cells("motoricScore").Value.ToString()) <= CheckCumMotoricScore.Item2 Then
                                 Exit Sub
                             ElseIf i = MotorIndex - CheckCumMotoricScore.Item1 + 1 Then
@@ -208,10 +209,10 @@ Partial Public Class mouseListForm
                         Dim IncontIndex As Integer
                         Dim i As Integer
                         IncontIndex = gridDBMouseScores.Rows.Count - 1
-                        For i = IncontIndex To IncontIndex - CheckCumIncontinence.Item1 + 1 Step -1
-                            ' Grid values are parsed as whole numbers, while the typed value only
-                            ' has to pass IsNumeric.
-                            If Int32.Parse(gridDBMouseScores.Rows(i).Cells("incontinence").Value.ToString()) <= CheckCumIncontinence.Item2 Then
+                        For i = IncontIndex To Math.Max(IncontIndex - CheckCumIncontinence.Item1 + 1, 0) Step -1
+                            ' Grid values are parsed as Double, as the typed value only has to pass
+                            ' IsNumeric and may have been saved as a decimal.
+                            If Double.Parse(gridDBMouseScores.Rows(i).Cells("incontinence").Value.ToString()) <= CheckCumIncontinence.Item2 Then
                                 Exit For
                             ElseIf i = IncontIndex - CheckCumIncontinence.Item1 + 1 Then
                                 ' Comparing the text with a number converts the text to Double,
@@ -241,8 +242,8 @@ Partial Public Class mouseListForm
                         Dim BehavIndex As Integer
                         Dim i As Integer
                         BehavIndex = gridDBMouseScores.Rows.Count - 1
-                        For i = BehavIndex To BehavIndex - CheckCumBehavior.Item1 + 1 Step -1
-                            If Int32.Parse(gridDBMouseScores.Rows(i).Cells("behavior").Value.ToString()) <= CheckCumBehavior.Item2 Then
+                        For i = BehavIndex To Math.Max(BehavIndex - CheckCumBehavior.Item1 + 1, 0) Step -1
+                            If Double.Parse(gridDBMouseScores.Rows(i).Cells("behavior").Value.ToString()) <= CheckCumBehavior.Item2 Then
                                 Exit For
                             ElseIf i = BehavIndex - CheckCumBehavior.Item1 + 1 Then
                                 If txtbBehavior.Text > CheckCumBehavior.Item2 Then

@@ -23,13 +23,21 @@ Public Class ChoosingLicenseTests
     End Sub
 
     <Fact>
-    Public Sub J1_CancelledFileDialogLeavesListsEmptyAndLoadLicenseDisabled()
+    Public Sub J1_CancelledFileDialogOrFileWithoutLicenseTableLeavesListsEmptyAndLoadLicenseDisabled()
         NewDb()
         Dim cl = mouselistv1.My.MyProject.Forms.ChoosingLicense
         cl.Show()
         Answer(Sub() cl.BtnLoadDB.PerformClick(), "Cancel")
         Assert.Equal(0, cl.cmbChooseUser.Items.Count)
         Assert.Equal(0, cl.cmbChooseLicense.Items.Count)
+        Assert.False(cl.BtnLoadLicense.Enabled)
+
+        ' An empty file: its one message is shown, no list is filled.
+        IO.File.WriteAllText(Db, "")
+        Dim seen = Answer(Sub() cl.BtnLoadDB.PerformClick(), Db)
+        Assert.Equal(2, seen.Count)
+        Assert.EndsWith("no such table: license", seen(1))
+        Assert.Equal(0, cl.cmbChooseUser.Items.Count)
         Assert.False(cl.BtnLoadLicense.Enabled)
     End Sub
 End Class

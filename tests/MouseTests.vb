@@ -37,7 +37,8 @@ Public Class MouseTests
     <Fact>
     Public Sub J7_RequiredChecksStoreNothing()
         NewDb(BaseRows & "INSERT INTO subproject VALUES (16,'Full',1,1); INSERT INTO proceduresInSubprojects VALUES (2,16);
-INSERT INTO genotypeForSubproject VALUES (16,1); INSERT INTO mouse (mouseAutoID, genotype_id, subproject_id) VALUES (300,1,16);")
+INSERT INTO genotypeForSubproject VALUES (16,1); INSERT INTO mouse (mouseAutoID, genotype_id, subproject_id) VALUES (300,1,16);
+INSERT INTO subproject VALUES (17,'NoGenotype',10,1); INSERT INTO proceduresInSubprojects VALUES (2,17);")
         Dim main = OpenMain()
         Dim seen = Answer(Sub() main.btnNewMouse.PerformClick())
         Assert.Equal({"Failed: Mouse auto ID has not been filled."}, seen)
@@ -51,6 +52,10 @@ INSERT INTO genotypeForSubproject VALUES (16,1); INSERT INTO mouse (mouseAutoID,
         main.txtbMouseAutoID.Text = "201"
         seen = Answer(Sub() main.btnNewMouse.PerformClick())
         Assert.Equal({"Warning: Max number of mice already assigned!"}, seen)
+
+        main.cmbSubprojects.SelectedIndex = 3
+        seen = Answer(Sub() main.btnNewMouse.PerformClick())
+        Assert.Equal({": Please specify a genotype."}, seen)
         Assert.Equal("5", Scalar("SELECT count(*) FROM mouse"))
     End Sub
 

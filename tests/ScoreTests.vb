@@ -65,6 +65,19 @@ INSERT INTO mouse VALUES (110,'M10','E5','2026-01-05',NULL,'WT',1,3,1,NULL); INS
     End Sub
 
     <Fact>
+    Public Sub J11_CumulativeCriteriaWithFewerGridRowsThanDaysDoNotWarn()
+        ' The grid holds one score, over every limit of L-1, whose criteria span two days.
+        NewDb(Scores & "INSERT INTO mouseScore VALUES (5,101,'2026-03-01',20,2.5,2,2,'');")
+        Dim main = OpenMain()
+        LoadScores(main, "101")
+        Enter(main.txtbNewMouseScoreMouse, "102")
+        Assert.Empty(Enter(main.txtbWeight, "25"))
+        Assert.Empty(Enter(main.txtbMotoricScore, "2.5"))
+        Assert.Empty(Enter(main.txtbIncontinence, "2"))
+        Assert.Empty(Enter(main.txtbBehavior, "2"))
+    End Sub
+
+    <Fact>
     Public Sub J11_WeightWithoutCumulativeWeightCriterionIsKeptAndNonNumberRefused()
         NewDb(Scores)
         Dim main = OpenMain(1)
