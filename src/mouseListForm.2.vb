@@ -112,10 +112,10 @@ Partial Public Class mouseListForm
 
     Private Sub ExecuteNonQuery(ByVal query As String, ByVal cn As SQLiteConnection)
 
-        Dim command As New SQLiteCommand(query, cn)
-        cn.ParseViaFramework = True
-        command.ExecuteNonQuery()
-        command.Dispose()
+        Using command As New SQLiteCommand(query, cn)
+            cn.ParseViaFramework = True
+            command.ExecuteNonQuery()
+        End Using
 
     End Sub
 
@@ -321,7 +321,7 @@ Partial Public Class mouseListForm
 
     ''' <summary>
     ''' Colours depend on how many mice are left. More than 5 shows no colour, 3 to 5 is yellow, 2
-    ''' or 1 is orange with a warning, and 0 is red. For example, max 20 with 18 assigned leaves 2,
+    ''' or 1 is orange with a warning, and 0 or fewer is red. For example, max 20 with 18 assigned leaves 2,
     ''' which is orange with "Warning! 2 mice left.".
     ''' </summary>
     Private Function ChangeColorMiceNumberAssigned(ByVal maxnum As Integer, ByVal assignednum As Integer) As Single
@@ -343,7 +343,7 @@ Partial Public Class mouseListForm
             MiceLeft = maxnum - assignednum
             TextBMiceNumberAssigned.BackColor = Color.Orange
             LblWarningMiceLeft.Text = "Warning! " & MiceLeft & " mouse left."
-        ElseIf maxnum - assignednum = 0 Then
+        ElseIf maxnum - assignednum <= 0 Then
             MiceLeft = 0
             TextBMiceNumberAssigned.BackColor = Color.Red
             LblWarningMiceLeft.Text = "Warning! " & MiceLeft & " mouse left."
@@ -392,9 +392,9 @@ Partial Public Class mouseListForm
         If mTbl.Rows.Count > 0 Then
             gridDBMouseScores.DataSource = Nothing
             gridDBMouseScores.DataSource = mTbl
-            ' Columns 3 and 4 are picked by position, so the formatting depends on the column
-            ' order of the query passed in.
-            gridDBMouseScores.Columns(3).DefaultCellStyle.Format = "N1"
+            ' Columns 5 and 4 (motoricScore and weight) are picked by position, so the formatting
+            ' depends on the column order of the query passed in.
+            gridDBMouseScores.Columns(5).DefaultCellStyle.Format = "N1"
             gridDBMouseScores.Columns(4).DefaultCellStyle.Format = "N1"
             gridDBMouseScores.Columns("mouseNumber").AutoSizeMode = DataGridViewAutoSizeColumnMode.ColumnHeader
             gridDBMouseScores.Columns("mouseAutoID").AutoSizeMode = DataGridViewAutoSizeColumnMode.ColumnHeader
@@ -559,9 +559,10 @@ Partial Public Class mouseListForm
             preselectProcedure_Boolean = False
         End If
 
-        ' With no procedures linked to the subproject, "-" is shown but MaxMiceNum keeps its
-        ' earlier value, and the colour check below still uses that value.
+        ' With no procedures linked to the subproject, "-" is shown and MaxMiceNum is read from
+        ' the subproject's own row, so the colour check below uses this subproject's limit.
         If dtAvailProcedures.Rows.Count < 1 Then
+            MaxMiceNum = DirectCast(cmbSubprojects.SelectedItem, DataRowView)("MaxMiceNumber").ToString
             TxtBMaxMiceNumber.Text = "-"
         Else
             MaxMiceNum = dtAvailProcedures.Rows(("0"))("MaxMiceNumber").ToString

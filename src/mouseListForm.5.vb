@@ -144,6 +144,7 @@ Partial Public Class mouseListForm
 
         If txtBSubprojectNewMouse.Text = "" Then
             MessageBox.Show("Load a subproject first.", "Failed")
+            Exit Sub
         End If
 
         'User selected one mouse to be terminated
