@@ -197,7 +197,7 @@ Partial Public Class mouseListForm
         ElseIf CmbGMO.Text = Nothing Then
             MessageBox.Show("Please specify a GMO.")
             Exit Sub
-        ElseIf assignGenotype(cmbGenotype.Text).Rows.Count < 1 Then
+        ElseIf cmbGenotype.Text = Nothing Then
             MessageBox.Show("Please specify a genotype.")
             Exit Sub
         ElseIf MessageBox.Show("Are following input data correct?" & System.Environment.NewLine _
