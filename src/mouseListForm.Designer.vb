@@ -1,6 +1,19 @@
 Partial Class mouseListForm
     Inherits System.Windows.Forms.Form
 
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()>
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            ' Finally runs the base disposal even if components.Dispose throws.
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.  
     'Do not modify it using the code editor.
@@ -1220,4 +1233,111 @@ Partial Class mouseListForm
         Me.PerformLayout()
 
     End Sub
+
+    Friend WithEvents gridDBMouseList As DataGridView
+    Friend WithEvents btnNewMouse As Button
+    Friend WithEvents btnNewProcedure As Button
+    Friend WithEvents GroupBox1 As GroupBox
+    Friend WithEvents txtbMouseNumber As TextBox
+    Friend WithEvents lblMouseNumber As Label
+    Friend WithEvents GroupBox2 As GroupBox
+    Friend WithEvents lblChooseLicense As Label
+    Friend WithEvents GroupBox3 As GroupBox
+    Friend WithEvents lblSubprojects As Label
+    Friend WithEvents cmbSubprojects As ComboBox
+    Friend WithEvents lblAvailableAnasthesia As Label
+    Friend WithEvents lblAvailableAnalgesia As Label
+    Friend WithEvents txtbAvailableAnalgesia As TextBox
+    Friend WithEvents txtbAvailableAnasthesia As TextBox
+    Friend WithEvents GroupBox4 As GroupBox
+    Friend WithEvents txtBSearchMouse As TextBox
+    Friend WithEvents btnSearchMouse As Button
+    Friend WithEvents DateOfBirth As DateTimePicker
+    Friend WithEvents Label2 As Label
+    Friend WithEvents txtbMouseAutoID As TextBox
+    Friend WithEvents Label1 As Label
+    Friend WithEvents DateOfDeath As DateTimePicker
+    Friend WithEvents cmbGenotype As ComboBox
+    Friend WithEvents txtBSubprojectNewMouse As TextBox
+    Friend WithEvents Label6 As Label
+    Friend WithEvents Label5 As Label
+    Friend WithEvents Label3 As Label
+    Friend WithEvents GroupBox5 As GroupBox
+    Friend WithEvents txtbNotesP As TextBox
+    Friend WithEvents Label9 As Label
+    Friend WithEvents txtbAntagonist As TextBox
+    Friend WithEvents Label8 As Label
+    Friend WithEvents DateOfProcedure As DateTimePicker
+    Friend WithEvents Label7 As Label
+    Friend WithEvents btnEditMouse As Button
+    Friend WithEvents GroupBox6 As GroupBox
+    Friend WithEvents btnNewMouseScore As Button
+    Friend WithEvents Label15 As Label
+    Friend WithEvents Label14 As Label
+    Friend WithEvents Label13 As Label
+    Friend WithEvents Label12 As Label
+    Friend WithEvents dateOfMouseScore As DateTimePicker
+    Friend WithEvents Label11 As Label
+    Friend WithEvents Label10 As Label
+    Friend WithEvents txtbBehavior As TextBox
+    Friend WithEvents txtbIncontinence As TextBox
+    Friend WithEvents txtbMotoricScore As TextBox
+    Friend WithEvents txtbWeight As TextBox
+    Friend WithEvents txtbNewMouseScoreMouse As TextBox
+    Friend WithEvents GroupBox7 As GroupBox
+    Friend WithEvents btnLoadMouseScores As Button
+    Friend WithEvents txtbLoadMouseScore As TextBox
+    Friend WithEvents Label16 As Label
+    Friend WithEvents gridDBProcedures As DataGridView
+    Friend WithEvents Label17 As Label
+    Friend WithEvents Label18 As Label
+    Friend WithEvents txtbMouseForProcedure As TextBox
+    Friend WithEvents Label19 As Label
+    Friend WithEvents GroupBox8 As GroupBox
+    Friend WithEvents btnLoadProcedure As Button
+    Friend WithEvents txtbLoadProcedure As TextBox
+    Friend WithEvents Label20 As Label
+    Friend WithEvents ContextMenuStripMouseList As ContextMenuStrip
+    Friend WithEvents EditToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents DeleteToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ContextMenuStripProcedures As ContextMenuStrip
+    Friend WithEvents EditProcedure As ToolStripMenuItem
+    Friend WithEvents DeleteProcedure As ToolStripMenuItem
+    Friend WithEvents btnEditProcedure As Button
+    Friend WithEvents btnEditMouseScore As Button
+    Friend WithEvents gridDBMouseScores As DataGridView
+    Friend WithEvents Label21 As Label
+    Friend WithEvents ContextMenuStripMouseScore As ContextMenuStrip
+    Friend WithEvents EditMouseScore As ToolStripMenuItem
+    Friend WithEvents DeleteMouseScore As ToolStripMenuItem
+    Friend WithEvents TxtBChosenLicense As TextBox
+    Friend WithEvents BtnChangeLicense As Button
+    Friend WithEvents LblHintInitWeight As Label
+    Friend WithEvents Label22 As Label
+    Friend WithEvents TxtBMaxMiceNumber As TextBox
+    Friend WithEvents RadioButtonSearchMiceSubproject As RadioButton
+    Friend WithEvents RadioButtonSearchAutoID As RadioButton
+    Friend WithEvents RadioButtonSearchPrivateNumber As RadioButton
+    Friend WithEvents Label23 As Label
+    Friend WithEvents TextBMiceNumberAssigned As TextBox
+    Friend WithEvents LblWarningMiceLeft As Label
+    Friend WithEvents CmbTermination As ComboBox
+    Friend WithEvents Label4 As Label
+    Friend WithEvents NewMouseScoreToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents NewProcedureToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents CheckBoxPassiveMouse As CheckBox
+    Friend WithEvents CheckBoxActiveMouse As CheckBox
+    Friend WithEvents RadioButtonSearchExperiment As RadioButton
+    Friend WithEvents TxtBNotesMS As TextBox
+    Friend WithEvents Label24 As Label
+    Friend WithEvents TxtBExperiment As TextBox
+    Friend WithEvents Label25 As Label
+    Friend WithEvents Label26 As Label
+    Friend WithEvents Label27 As Label
+    Friend WithEvents Label28 As Label
+    Friend WithEvents BtnTerminateMouse As Button
+    Friend WithEvents TerminateMouseToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents CmbGMO As ComboBox
+    Friend WithEvents Label29 As Label
+    Friend WithEvents ListBoxAvailableProcedures As ListBox
 End Class
