@@ -6,13 +6,13 @@ Partial Public Class mouseListForm
     Public Sub mouseListForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.CenterToScreen()
         Me.txtBSearchMouse.CharacterCasing = CharacterCasing.Normal
-        SendMessage(Me.txtBSearchMouse.Handle, 5377, 0, "Search...")
+        SendMessage(Me.txtBSearchMouse.Handle, EM_SETCUEBANNER, 0, "Search...")
         Me.txtBSearchMouse.Text = Nothing
         Me.txtbLoadMouseScore.CharacterCasing = CharacterCasing.Normal
-        SendMessage(Me.txtbLoadMouseScore.Handle, 5377, 0, "Search...")
+        SendMessage(Me.txtbLoadMouseScore.Handle, EM_SETCUEBANNER, 0, "Search...")
         Me.txtbLoadMouseScore.Text = Nothing
         Me.txtbLoadProcedure.CharacterCasing = CharacterCasing.Normal
-        SendMessage(Me.txtbLoadProcedure.Handle, 5377, 0, "Search...")
+        SendMessage(Me.txtbLoadProcedure.Handle, EM_SETCUEBANNER, 0, "Search...")
         Me.txtbLoadProcedure.Text = Nothing
 
         ' These values come from the ChoosingLicense form instance, so its selections must be made
@@ -32,7 +32,7 @@ Partial Public Class mouseListForm
 
         ' This reads the limit from the first subproject row before binding. It throws if the
         ' license has no subprojects, because row 0 does not exist.
-        MaxMiceNum = dtSubprojects.Rows(("0"))("MaxMiceNumber").ToString
+        MaxMiceNum = dtSubprojects.Rows(0)("MaxMiceNumber").ToString
         TxtBMaxMiceNumber.Text = MaxMiceNum
 
         ' Binding the list fires cmbSubprojects_SelectedIndexChanged for the first subproject,
@@ -565,7 +565,7 @@ Partial Public Class mouseListForm
             MaxMiceNum = DirectCast(cmbSubprojects.SelectedItem, DataRowView)("MaxMiceNumber").ToString
             TxtBMaxMiceNumber.Text = "-"
         Else
-            MaxMiceNum = dtAvailProcedures.Rows(("0"))("MaxMiceNumber").ToString
+            MaxMiceNum = dtAvailProcedures.Rows(0)("MaxMiceNumber").ToString
             TxtBMaxMiceNumber.Text = MaxMiceNum
         End If
 

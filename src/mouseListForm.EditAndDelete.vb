@@ -11,8 +11,6 @@ Partial Public Class mouseListForm
         ' The yyyy-MM-dd pattern zero-pads month and day, so stored dates sort as text in date
         ' order.
         Dim dateOfBirthText As String = Format(DateOfBirth.Value, "yyyy-MM-dd")
-        Dim subprojectTable As New DataTable
-        Dim genotypeTable As New DataTable
 
 
         If txtbMouseAutoID.Text = "" Then
@@ -133,8 +131,6 @@ Partial Public Class mouseListForm
 
 
         Dim dateOfDeathText As String = Format(DateOfDeath.Value, "yyyy-MM-dd")
-        Dim subprojectTable As New DataTable
-        Dim genotypeTable As New DataTable
 
 
         If txtbMouseAutoID.Text = "" Then
@@ -331,8 +327,8 @@ Partial Public Class mouseListForm
             dateOfMouseScore.Value = CDate(dateOfMouseScoreRam)
 
 
-            txtbWeight.Text = CStr(weightRam)
-            TxtBNotesMS.Text = CStr(MSnotesRam)
+            txtbWeight.Text = weightRam
+            TxtBNotesMS.Text = MSnotesRam
 
             ' The mouse's first weight is shown as a hint. If it does not parse under the current
             ' culture, nothing is filled further and the edit is not armed.

@@ -16,8 +16,6 @@ Partial Public Class mouseListForm
         chosenProcedure = ListBoxAvailableProcedures.Text
 
         Dim dat As New DataTable
-        Dim chosenAnalgesia As String = Nothing
-        Dim chosenAnasthesia As String = Nothing
 
 
         dat = loadAnalgesia(chosenProcedure)
@@ -25,8 +23,7 @@ Partial Public Class mouseListForm
         If dat.Rows.Count < 1 Then
             txtbAvailableAnalgesia.Text = "-none-"
         Else
-            chosenAnalgesia = dat.Rows(CInt("0")).Item("analgesia").ToString
-            txtbAvailableAnalgesia.Text = chosenAnalgesia
+            txtbAvailableAnalgesia.Text = dat.Rows(0).Item("analgesia").ToString
         End If
 
         dat = loadAnasthesia(chosenProcedure)
@@ -34,8 +31,7 @@ Partial Public Class mouseListForm
         If dat.Rows.Count < 1 Then
             txtbAvailableAnasthesia.Text = "-none-"
         Else
-            chosenAnasthesia = dat.Rows(CInt("0")).Item("anasthesia").ToString
-            txtbAvailableAnasthesia.Text = chosenAnasthesia
+            txtbAvailableAnasthesia.Text = dat.Rows(0).Item("anasthesia").ToString
         End If
 
         If txtbAvailableAnasthesia.Text = "MMF" Then
@@ -66,7 +62,7 @@ Partial Public Class mouseListForm
     Private Sub txtBSearchMouse_TextChanged(sender As Object, e As EventArgs) Handles txtBSearchMouse.TextChanged
         If txtBSearchMouse.Text = Nothing Then
             txtBSearchMouse.CharacterCasing = Windows.Forms.CharacterCasing.Normal
-            SendMessage(txtBSearchMouse.Handle, &H1501, 0, "Search...")
+            SendMessage(txtBSearchMouse.Handle, EM_SETCUEBANNER, 0, "Search...")
         Else
             txtBSearchMouse.CharacterCasing = Windows.Forms.CharacterCasing.Normal
         End If
@@ -168,8 +164,6 @@ Partial Public Class mouseListForm
     End Sub
     Private Sub txtbMouseAutoID_LostFocus(sender As Object, e As EventArgs) Handles txtbMouseAutoID.LostFocus
 
-        Dim dat As New DataTable
-
         If assignMouseAutoID(txtbMouseAutoID.Text).Rows.Count > 0 Then
             MessageBox.Show("Mouse ID already exists!", "Choose another ID.", MessageBoxButtons.OK, MessageBoxIcon.Stop)
             txtbMouseAutoID.Clear()
@@ -180,7 +174,6 @@ Partial Public Class mouseListForm
         Dim chosenDoB As String = Format(DateOfBirth.Value, "yyyy-MM-dd")
         Dim chosenSubproject As String
         Dim chosenGenotypeList As New DataTable
-        Dim dat2 As New DataTable
 
 
         MLeft = ChangeColorMiceNumberAssigned(MaxMiceNum, MiceNumAssigned)
