@@ -20,8 +20,8 @@ Public Class ChoosingLicense
                     ' This is set before Open so it applies when the connection string is parsed.
                     dbConnection.ParseViaFramework = True
                     dbConnection.Open()
-                    Using sqlite_datareader As SQLiteDataAdapter = New SQLiteDataAdapter(dbCommand)
-                        sqlite_datareader.Fill(dbDataTable)
+                    Using dbDataAdapter As SQLiteDataAdapter = New SQLiteDataAdapter(dbCommand)
+                        dbDataAdapter.Fill(dbDataTable)
                     End Using
                 End Using
             End Using
@@ -43,8 +43,8 @@ Public Class ChoosingLicense
                 Using dbCommand As New SQLiteCommand(dbQuery, dbConnection)
                     dbConnection.ParseViaFramework = True
                     dbConnection.Open()
-                    Using sqlite_datareader As SQLiteDataAdapter = New SQLiteDataAdapter(dbCommand)
-                        sqlite_datareader.Fill(dbDataTable)
+                    Using dbDataAdapter As SQLiteDataAdapter = New SQLiteDataAdapter(dbCommand)
+                        dbDataAdapter.Fill(dbDataTable)
                     End Using
                 End Using
             End Using

@@ -75,7 +75,7 @@ Partial Public Class mouseListForm
     ''' </summary>
     Private Sub TerminateMouseToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles TerminateMouseToolStripMenuItem.Click
 
-        Dim subprojectTable As New DataTable
+        Dim genotypeTable As New DataTable
 
         If gridDBMouseList.SelectedRows.Count = 1 Then
             txtbMouseNumber.ReadOnly = True
@@ -90,9 +90,9 @@ Partial Public Class mouseListForm
             TxtBExperiment.Text = experimentRam
 
 
-            subprojectTable = loadGenotype(mouseSubprojectRam)
+            genotypeTable = loadGenotype(mouseSubprojectRam)
             cmbGenotype.DisplayMember = "genotype"
-            cmbGenotype.DataSource = subprojectTable
+            cmbGenotype.DataSource = genotypeTable
             cmbGenotype.SelectedIndex = cmbGenotype.FindStringExact(genotypeRam)
             ' The Simple style with Enabled off shows the genotype as fixed text.
             ' BtnTerminateMouse_Click restores DropDownList afterwards.
@@ -219,16 +219,16 @@ Partial Public Class mouseListForm
                 If row.Selected = True Then
                     ' The first column of the bound row is read as the mouse auto ID.
                     mouseAutoIDRam_QuickLoad = row.DataBoundItem(0).ToString
-                    Dim procedureTable = New DataTable
-                    procedureTable = CheckIFMSExist(mouseAutoIDRam_QuickLoad)
-                    Dim mouseScoreTable As New DataTable
-                    mouseScoreTable = CheckIFPExist(mouseAutoIDRam_QuickLoad)
+                    Dim scoreTable = New DataTable
+                    scoreTable = CheckIFMSExist(mouseAutoIDRam_QuickLoad)
+                    Dim procedureTable As New DataTable
+                    procedureTable = CheckIFPExist(mouseAutoIDRam_QuickLoad)
 
                     ' A mouse is deleted only when both lookups return no rows.
-                    If mouseScoreTable.Rows.Count > 0 Then
+                    If procedureTable.Rows.Count > 0 Then
                         MsgBox("Can't delete the mouse Auto ID: " + mouseAutoIDRam_QuickLoad + ", because it already has at least one matching procedure.")
                         Exit Sub
-                    ElseIf procedureTable.Rows.Count > 0 Then
+                    ElseIf scoreTable.Rows.Count > 0 Then
                         MsgBox("Can't delete the mouse Auto ID: " + mouseAutoIDRam_QuickLoad + ", because it already has at least one matching score.")
                         Exit Sub
                     Else
@@ -573,9 +573,9 @@ Partial Public Class mouseListForm
 
             ' The lookup is by mouse ID. Column 1 of the first row holds the subproject name.
             subprojectTable = assignSubprojectToMouseProcedure(txtbMouseForProcedure.Text)
-            Dim provideMouseSubproject As String
+            Dim chosenSubprojectForProcedure As String
             If subprojectTable.Rows.Count > 0 Then
-                provideMouseSubproject = subprojectTable.Rows(0).ItemArray(1).ToString
+                chosenSubprojectForProcedure = subprojectTable.Rows(0).ItemArray(1).ToString
 
             Else
                 ' With no mouse, the subproject box is unlocked for manual choice. Otherwise
@@ -592,7 +592,7 @@ Partial Public Class mouseListForm
 
             ' The subproject is selected and then locked, so an existing procedure keeps its
             ' mouse's subproject.
-            cmbSubprojects.SelectedIndex = cmbSubprojects.FindStringExact(provideMouseSubproject)
+            cmbSubprojects.SelectedIndex = cmbSubprojects.FindStringExact(chosenSubprojectForProcedure)
             cmbSubprojects.DropDownStyle = ComboBoxStyle.Simple
             cmbSubprojects.Enabled = False
 

@@ -74,10 +74,10 @@ Partial Public Class mouseListForm
     End Sub
 
     Private Sub btnNewMouseScore_Click(sender As Object, e As EventArgs) Handles btnNewMouseScore.Click
-        Dim dateOfMouseScore As String
+        Dim dateOfMouseScoreText As String
         ' The yyyy-MM-dd text sorts in date order, which the ORDER BY mouseScore.date searches
         ' rely on.
-        dateOfMouseScore = Format(Me.dateOfMouseScore.Value, "yyyy-MM-dd")
+        dateOfMouseScoreText = Format(Me.dateOfMouseScore.Value, "yyyy-MM-dd")
         Dim dtMouseScore As New DataTable
         Dim chosenmouseAutoID As Integer
         Dim getMotoricScore As Double
@@ -163,7 +163,7 @@ Partial Public Class mouseListForm
         If showCritMessage Then
             MessageBox.Show(critMessage, "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End If
-        If MessageBox.Show("Are following input data correct?" & Environment.NewLine & " " & Environment.NewLine & "User's mouse number:   " & txtbNewMouseScoreMouse.Text & Environment.NewLine & "Date of mouse score:   " & dateOfMouseScore & Environment.NewLine & "Weight:    " & getWeight & Environment.NewLine & "Motoric score:  " & getMotoricScore & Environment.NewLine & "Incontinence:   " & txtbIncontinence.Text & Environment.NewLine & "Behavior:    " & txtbBehavior.Text & Environment.NewLine & "Notes:   " & TxtBNotesMS.Text, "Please confirm", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
+        If MessageBox.Show("Are following input data correct?" & Environment.NewLine & " " & Environment.NewLine & "User's mouse number:   " & txtbNewMouseScoreMouse.Text & Environment.NewLine & "Date of mouse score:   " & dateOfMouseScoreText & Environment.NewLine & "Weight:    " & getWeight & Environment.NewLine & "Motoric score:  " & getMotoricScore & Environment.NewLine & "Incontinence:   " & txtbIncontinence.Text & Environment.NewLine & "Behavior:    " & txtbBehavior.Text & Environment.NewLine & "Notes:   " & TxtBNotesMS.Text, "Please confirm", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
             dtMouseScore = assignMouseScore(txtbNewMouseScoreMouse.Text)
             If dtMouseScore.Rows.Count > 0 Then
                 ' The first column of the first returned row is taken as the mouse's key for the
@@ -176,7 +176,7 @@ Partial Public Class mouseListForm
             ' Weight and motoric score are turned into text with the local separator. SQL replace
             ' turns a comma back into a point, so stored decimals always use ".". Single quotes in
             ' free text are doubled so the text stays inside its SQL literal.
-            WriteDB("insert into mouseScore (mouseAutoID_ID, date, weight, motoricScore, incontinence, behavior, notes) values ('" & chosenmouseAutoID & "','" & dateOfMouseScore & "', replace('" & getWeight & "', ',' , '.') , replace('" & getMotoricScore & "', ',' , '.') , '" & Replace(txtbIncontinence.Text, "'", "''") & "','" & Replace(txtbBehavior.Text, "'", "''") & "','" & Replace(TxtBNotesMS.Text, "'", "''") & "')")
+            WriteDB("insert into mouseScore (mouseAutoID_ID, date, weight, motoricScore, incontinence, behavior, notes) values ('" & chosenmouseAutoID & "','" & dateOfMouseScoreText & "', replace('" & getWeight & "', ',' , '.') , replace('" & getMotoricScore & "', ',' , '.') , '" & Replace(txtbIncontinence.Text, "'", "''") & "','" & Replace(txtbBehavior.Text, "'", "''") & "','" & Replace(TxtBNotesMS.Text, "'", "''") & "')")
             LoadMouseScores(searchMouseScoreCMD)
             ' Entry state is reset after a save, so the next mouse does not inherit the initial
             ' weight or the last motoric score.
@@ -291,7 +291,7 @@ Partial Public Class mouseListForm
         Dim dtMouse As New DataTable
         Dim dtProcedure As New DataTable
         Dim chosenmouseAutoID As Integer
-        Dim chosenProcedureID As Integer
+        Dim chosenProcedureTypeID As Integer
         If txtbMouseForProcedure.Text = "" Then
             MessageBox.Show("Mouse Auto ID has not been filled.", "Failed")
             Exit Sub
@@ -310,12 +310,12 @@ Partial Public Class mouseListForm
                 End If
                 dtProcedure = assignProcedureType(chosenProcedure)
                 If dtProcedure.Rows.Count > 0 Then
-                    chosenProcedureID = CInt(dtProcedure.Rows(0).ItemArray(0).ToString())
+                    chosenProcedureTypeID = CInt(dtProcedure.Rows(0).ItemArray(0).ToString())
                 Else
                     MessageBox.Show("Err002", "Failed to assign the procedure type to database")
                     Exit Sub
                 End If
-                WriteDB("insert into procedure (mouseAutoID_id, procedureType_id, dateOfProcedure, notes, antagonist) values ('" & chosenmouseAutoID & "','" & chosenProcedureID & "','" & theDateOfProcedure & "','" & Replace(txtbNotesP.Text, "'", "''") & "','" & Replace(txtbAntagonist.Text, "'", "''") & "')")
+                WriteDB("insert into procedure (mouseAutoID_id, procedureType_id, dateOfProcedure, notes, antagonist) values ('" & chosenmouseAutoID & "','" & chosenProcedureTypeID & "','" & theDateOfProcedure & "','" & Replace(txtbNotesP.Text, "'", "''") & "','" & Replace(txtbAntagonist.Text, "'", "''") & "')")
                 txtbNotesP.Clear()
                 txtbMouseForProcedure.Clear()
                 ' The subproject list is unlocked again after the procedure is stored.

@@ -172,7 +172,7 @@ Partial Public Class mouseListForm
     Private Sub btnNewMouse_Click(sender As Object, e As EventArgs) Handles btnNewMouse.Click
 
         Dim chosenDoB As String = Format(DateOfBirth.Value, "yyyy-MM-dd")
-        Dim chosenSubproject As String
+        Dim subprojectID As String
         Dim chosenGenotypeList As New DataTable
 
 
@@ -205,9 +205,9 @@ Partial Public Class mouseListForm
 
             chosenGenotypeList = assignGenotype(cmbGenotype.Text)
             chosenGenotype = chosenGenotypeList.Rows(0).ItemArray(0).ToString
-            chosenSubproject = assignSubproject(txtBSubprojectNewMouse.Text).Rows(0).ItemArray(0).ToString
+            subprojectID = assignSubproject(txtBSubprojectNewMouse.Text).Rows(0).ItemArray(0).ToString
 
-            WriteDB("insert into mouse (mouseNumber, mouseAutoID, experiment, dateOfBirth, genModified, genotype_id, subproject_id, user_id) values ('" & Replace(txtbMouseNumber.Text, "'", "''") & "','" & Replace(txtbMouseAutoID.Text, "'", "''") & "','" & Replace(TxtBExperiment.Text, "'", "''") & "','" & chosenDoB & "','" & Replace(CmbGMO.Text, "'", "''") & "','" & chosenGenotype & "','" & chosenSubproject & "','" & chosenUserID & "')")
+            WriteDB("insert into mouse (mouseNumber, mouseAutoID, experiment, dateOfBirth, genModified, genotype_id, subproject_id, user_id) values ('" & Replace(txtbMouseNumber.Text, "'", "''") & "','" & Replace(txtbMouseAutoID.Text, "'", "''") & "','" & Replace(TxtBExperiment.Text, "'", "''") & "','" & chosenDoB & "','" & Replace(CmbGMO.Text, "'", "''") & "','" & chosenGenotype & "','" & subprojectID & "','" & chosenUserID & "')")
 
             txtbMouseNumber.Clear()
             txtbMouseAutoID.Clear()
@@ -339,12 +339,12 @@ Partial Public Class mouseListForm
                 Else
                     If CheckCumWeight().Item1 > 0 Then
                         If gridDBMouseScores.Columns.Count > 2 Then
-                            Dim GridCount As Integer = gridDBMouseScores.Rows.Count() - 1
-                            Dim RowNeg As Integer = GridCount - CheckCumWeight().Item1 + 1
-                            For RowPos As Integer = GridCount To Math.Max(RowNeg, 0) Step -1
+                            Dim NewestRow As Integer = gridDBMouseScores.Rows.Count() - 1
+                            Dim OldestRow As Integer = NewestRow - CheckCumWeight().Item1 + 1
+                            For RowPos As Integer = NewestRow To Math.Max(OldestRow, 0) Step -1
                                 If Double.Parse(gridDBMouseScores.Rows(RowPos).Cells("weight").Value.ToString()) >= (1 - CheckCumWeight().Item2) * InitialWeight Then
                                     Exit For
-                                ElseIf RowPos = RowNeg Then
+                                ElseIf RowPos = OldestRow Then
                                     If PutWeight < (1 - CheckCumWeight().Item2) * InitialWeight Then
                                         MessageBox.Show("Termination criteria due to cumulative weight loss (>" & CheckCumWeight().Item2 * 100 & "% for " & CheckCumWeight().Item1 & " day(s)) reached!", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                                     End If
