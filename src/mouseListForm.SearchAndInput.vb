@@ -1,8 +1,4 @@
-Imports System.Data.Sql
-Imports System.Data.SqlClient
 Imports System.Data.SQLite
-Imports System.Math
-Imports System.Runtime.InteropServices
 
 Partial Public Class mouseListForm
     Inherits Form

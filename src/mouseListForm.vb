@@ -1,5 +1,4 @@
 Imports System.Data.SQLite
-Imports System.Drawing.Printing
 Imports System.Globalization
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
