@@ -67,11 +67,11 @@ Public Class ChoosingLicense
             ' Source=C:\x.db", which is what the label shows.
             DB_Path = "Data Source=" & DB_Path_Input
             LblDBPath.Text = DB_Path
-            Dim dbDataTable1 As New DataTable
-            dbDataTable1 = loadLicense()
+            Dim dbLicenseTable As New DataTable
+            dbLicenseTable = loadLicense()
             ' A file that cannot be read, or has no license table, gives a table without columns:
             ' its message is shown, and nothing is bound or loaded from it.
-            If dbDataTable1.Columns.Count = 0 Then
+            If dbLicenseTable.Columns.Count = 0 Then
                 BtnLoadLicense.Enabled = False
                 Exit Sub
             End If
@@ -80,14 +80,14 @@ Public Class ChoosingLicense
             ' value.
             cmbChooseLicense.ValueMember = "id"
             cmbChooseLicense.DisplayMember = "licenseNumber"
-            cmbChooseLicense.DataSource = dbDataTable1
+            cmbChooseLicense.DataSource = dbLicenseTable
             BtnLoadLicense.Enabled = True
 
-            Dim dbDataTable2 As New DataTable
-            dbDataTable2 = loadUser()
+            Dim dbUserTable As New DataTable
+            dbUserTable = loadUser()
             cmbChooseUser.ValueMember = "id"
             cmbChooseUser.DisplayMember = "name"
-            cmbChooseUser.DataSource = dbDataTable2
+            cmbChooseUser.DataSource = dbUserTable
         End If
     End Sub
 

@@ -118,7 +118,7 @@ Partial Public Class mouseListForm
     Private Sub btnSearchMouse_Click(sender As Object, e As EventArgs) Handles btnSearchMouse.Click
 
         Dim dat As New DataTable
-        Dim dat2 As New DataTable
+        Dim dtMouseList As New DataTable
         Dim searchText As String = Replace(txtBSearchMouse.Text, "'", "''")
 
 
@@ -152,8 +152,8 @@ Partial Public Class mouseListForm
         End If
 
         'fill available Mice Boxes
-        dat2 = loadMouseList(chosenSubprojectID)
-        MiceNumAssigned = dat2.Rows.Count
+        dtMouseList = loadMouseList(chosenSubprojectID)
+        MiceNumAssigned = dtMouseList.Rows.Count
         TextBMiceNumberAssigned.Text = MiceNumAssigned
         Call ChangeColorMiceNumberAssigned(MaxMiceNum, MiceNumAssigned)
 
